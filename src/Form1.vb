@@ -36,6 +36,9 @@ Public Class Form1
         Select Case result
             Case DialogResult.Yes
                 Timer1.Stop()
+                ' Mono's Application.Exit leaves the form undisposed, and a tray icon still shown
+                ' is then removed by the finalizer, which hangs the exit.
+                NotifyIcon1.Visible = False
                 Application.Exit()
                 Exit Sub
             Case DialogResult.No
