@@ -123,13 +123,14 @@ Public Class FirstLaunchTests
         Dim start As New ProcessStartInfo("mono", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LAN.exe")) With {.UseShellExecute = False}
         start.EnvironmentVariables("XDG_DATA_HOME") = home
         Dim saved As New Xml.XmlDocument()
+        Dim deadline As DateTime = Now.AddSeconds(30)
         Using program As Process = Process.Start(start)
             Do
                 Threading.Thread.Sleep(200)
                 Try
                     saved.Load(Directory.GetFiles(home, "user.config", SearchOption.AllDirectories).Single())
                     Exit Do
-                Catch ex As Exception When Not program.HasExited
+                Catch ex As Exception When Not program.HasExited AndAlso Now < deadline
                 End Try
             Loop
             program.Kill()
