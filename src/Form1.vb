@@ -37,7 +37,7 @@ Public Class Form1
             Case DialogResult.Yes
                 Timer1.Stop()
                 ' Mono's Application.Exit leaves the form undisposed, and a tray icon still shown
-                ' is then removed by the finalizer, which hangs the exit.
+                ' is then removed by the finalizer, which crashes or hangs the exit.
                 NotifyIcon1.Visible = False
                 Application.Exit()
                 Exit Sub
