@@ -14,9 +14,14 @@ Public Class Form1
         Dim objPing As New System.Net.NetworkInformation.Ping
         Dim objPingReply As System.Net.NetworkInformation.PingReply
         'pingチェック実行
-        objPingReply = objPing.Send(TextBox_pingあて先.Text)
+        ' A target that cannot be resolved, or a network error, raises here; it counts as 失敗.
+        Try
+            objPingReply = objPing.Send(TextBox_pingあて先.Text)
+        Catch ex As Exception
+            objPingReply = Nothing
+        End Try
         データ作成()
-        If objPingReply.Status = System.Net.NetworkInformation.IPStatus.Success Then
+        If objPingReply IsNot Nothing AndAlso objPingReply.Status = System.Net.NetworkInformation.IPStatus.Success Then
             成功追加()
         Else
             失敗追加()
@@ -87,6 +92,17 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' Checked before the window hides: more than 35,791 minutes overflows Integer in milliseconds,
+        ' and the folder must already exist, because only the file is ever created.
+        Dim 間隔 As Integer
+        If Not Integer.TryParse(Me.TextBox2.Text, 間隔) OrElse 間隔 < 1 OrElse 間隔 > 35791 _
+            OrElse Not System.IO.Directory.Exists(Me.TextBox_outpass.Text) Then
+            MessageBox.Show("確認間隔は1～35791(分)、確認結果保存フォルダパスは作成済みのフォルダを入力してください。", _
+                            "入力確認", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         My.Settings.pingあて先 = Me.TextBox_pingあて先.Text
         My.Settings.確認間隔 = Me.TextBox2.Text
         My.Settings.確認結果保存フォルダパス = Me.TextBox_outpass.Text
@@ -96,9 +112,8 @@ Public Class Form1
         ' The timer first fires after one full interval, so the first check runs here straight
         ' away.
         LANチェック()           '初回チェック
-        ' Minutes to milliseconds, so 60 gives 3,600,000. Non-numeric text makes CInt raise, and
-        ' more than 35,791 minutes overflows Integer.
-        Timer1.Interval = CInt(Me.TextBox2.Text) * 60 * 1000
+        ' Minutes to milliseconds, so 60 gives 3,600,000.
+        Timer1.Interval = 間隔 * 60 * 1000
         Timer1.Start()          '2回目から
     End Sub
 End Class

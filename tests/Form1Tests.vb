@@ -4,13 +4,19 @@ Public Class Form1Tests
     Private Const LogName As String = "LANチェック結果.txt"
     Private Const SuccessLine As String = "^\d{12} 127\.0\.0\.1へのping 成功$"
 
-    ' Fills the window as a user does, with 127.0.0.1 every minute into the given folder, and presses 実行.
-    Private Shared Function Run実行(folder As String) As Form1
+    ' Fills the window as a user does, with 127.0.0.1 every interval minutes into the given folder.
+    Private Shared Function Filled(folder As String, Optional interval As String = "1") As Form1
         Dim form As New Form1()
         form.Show()
         form.TextBox_pingあて先.Text = "127.0.0.1"
-        form.TextBox2.Text = "1"
+        form.TextBox2.Text = interval
         form.TextBox_outpass.Text = folder
+        Return form
+    End Function
+
+    ' Fills the window with 127.0.0.1 every minute into the given folder, and presses 実行.
+    Private Shared Function Run実行(folder As String) As Form1
+        Dim form As Form1 = Filled(folder)
         form.Button1.PerformClick()
         Return form
     End Function
@@ -26,8 +32,8 @@ Public Class Form1Tests
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Timer1, {EventArgs.Empty})
     End Sub
 
-    ' Presses the button named button on the next message box, and returns its title.
-    Private Shared Function Answer(form As Form1, button As String) As String
+    ' Presses the button named button on the next message box that press brings up, and returns its title.
+    Private Shared Function Answer(form As Form1, button As String, press As Action) As String
         Dim question As String = Nothing
         Dim waiter As New Timer() With {.Interval = 200}
         AddHandler waiter.Tick, Sub()
@@ -43,7 +49,7 @@ Public Class Form1Tests
                                     Next
                                 End Sub
         waiter.Start()
-        form.終了ToolStripMenuItem.PerformClick()
+        press()
         waiter.Dispose()
         Return question
     End Function
@@ -62,6 +68,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub 実行RefusesBadIntervalOrMissingFolderAndStaysOpen()
+        Dim folder As String = NewFolder()
+        For Each boxes As String() In {New String() {folder, "abc"}, New String() {folder, "0"}, New String() {Path.Combine(folder, "missing"), "1"}}
+            Using form As Form1 = Filled(boxes(0), boxes(1))
+                Assert.Equal("入力確認", Answer(form, "OK", AddressOf form.Button1.PerformClick))
+                Assert.True(form.Visible)
+                Assert.False(form.Timer1.Enabled)
+            End Using
+        Next
+        Assert.Empty(Directory.GetFileSystemEntries(folder))
+    End Sub
+
+    <Fact>
     Public Sub TickAppendsToLogThatAlreadyExists()
         Dim folder As String = NewFolder()
         File.WriteAllText(Path.Combine(folder, LogName), "earlier" & vbCrLf)
@@ -75,7 +94,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub TickWrites失敗WhenTargetDoesNotAnswer()
+    Public Sub TickWrites失敗WhenTargetDoesNotAnswerOrResolve()
         ' Only in the private network namespace that the README's test command makes, where lo is all there is.
         Assert.Single(Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces())
         Dim folder As String = NewFolder()
@@ -86,7 +105,11 @@ Public Class Form1Tests
             Finally
                 File.WriteAllText("/proc/sys/net/ipv4/icmp_echo_ignore_all", "0")
             End Try
-            Assert.Matches("^\d{12} 127\.0\.0\.1へのping 失敗$", File.ReadAllLines(Path.Combine(folder, LogName))(1))
+            form.TextBox_pingあて先.Text = "name.invalid"
+            Tick(form)
+            Dim lines As String() = File.ReadAllLines(Path.Combine(folder, LogName))
+            Assert.Matches("^\d{12} 127\.0\.0\.1へのping 失敗$", lines(1))
+            Assert.Matches("^\d{12} name\.invalidへのping 失敗$", lines(2))
         End Using
     End Sub
 
@@ -106,10 +129,10 @@ Public Class Form1Tests
         Using form As Form1 = Run実行(NewFolder())
             Dim closing As Integer = 0
             AddHandler form.FormClosing, Sub() closing += 1
-            Assert.Equal("終了確認", Answer(form, "No"))
+            Assert.Equal("終了確認", Answer(form, "No", AddressOf form.終了ToolStripMenuItem.PerformClick))
             Assert.True(form.Timer1.Enabled)
             Assert.Equal(0, closing)
-            Answer(form, "Yes")
+            Answer(form, "Yes", AddressOf form.終了ToolStripMenuItem.PerformClick)
             Assert.False(form.Timer1.Enabled)
             Assert.Equal(1, closing)
         End Using

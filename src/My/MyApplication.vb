@@ -61,6 +61,8 @@ Namespace My
                     my_JWord.Dispose()
                 End If
             End If
+            If myReg_bit32 IsNot Nothing Then myReg_bit32.Close()
+            If myReg_bit64 IsNot Nothing Then myReg_bit64.Close()
             MySettingsProperty.Settings.初回起動 = False
             MySettingsProperty.Settings.Save()
             '79 64bit OS対応おわり-----------------------------------------------------------------------
